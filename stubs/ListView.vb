@@ -97,11 +97,8 @@ Namespace MicroFour.StrataFrame.UI.Windows.Forms.Infragistics
             For row = 0 To bo.CurrentDataTable.Rows.Count - 1
                 bo.CurrentRowIndex = row
                 Dim values = settings.DisplayFieldNames.Select(Function(name) fields(name).GetValue(bo)).ToArray()
-                Dim item = Items.Add(String.Format(settings.FormatColumns(0).FormatString, values))
-                For column = 1 To settings.FormatColumns.Count - 1
-                    item.SubItems.Add(String.Format(settings.FormatColumns(column).FormatString, values))
-                Next
-                item.Tag = fields(settings.ValueMember).GetValue(bo)
+                Dim texts = settings.FormatColumns.Select(Function(column) String.Format(column.FormatString, values)).ToArray()
+                Items.Add(New ListViewItem(texts) With {.Tag = fields(settings.ValueMember).GetValue(bo)})
             Next
             EndUpdate()
         End Sub
