@@ -17,13 +17,12 @@ Public Class Form1
         btnLocal.Enabled = False
         btnNew.Enabled = False
 
-        'Clear the existing list
+        'Clear the existing list and the customers an earlier click loaded
         lvCustomer.Items.Clear()
+        Customer1.CurrentDataTable.Clear()
 
         'Populate a local BusinessObject with data.
         For i = 1 To 150
-            ' Customer1 is never emptied here, so each click appends 150 more rows, repeating
-            ' cu_pk 1 to 150.
             With Customer1
                 .Add()
                 .cu_pk = i

@@ -54,7 +54,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub LoadBO_Appends150CustomersEachClickAndEnablesDisplay()
+    Public Sub LoadBO_Loads150CustomersEachClickAndEnablesDisplay()
         Using f1 = ShownForm1()
             f1.btnLoad.PerformClick()
             Dim rows = f1.Customer1.CurrentDataTable.Rows
@@ -65,8 +65,8 @@ Public Class JobTests
             Assert.True(f1.btnNew.Enabled)
 
             f1.btnLoad.PerformClick()
-            Assert.Equal(300, rows.Count)
-            Assert.Equal(New Object() {1, "Customer1", "1 Maple Street", "San Diego", "CA"}, rows(150).ItemArray)
+            Assert.Equal(150, rows.Count)
+            Assert.Equal(New Object() {150, "Customer150", "150 Maple Street", "San Diego", "CA"}, rows(149).ItemArray)
         End Using
     End Sub
 
@@ -83,7 +83,7 @@ Public Class JobTests
             f1.btnLoad.PerformClick()
             Assert.Empty(f1.lvCustomer.Items)
             f1.btnLocal.PerformClick()
-            Assert.Equal(300, f1.lvCustomer.Items.Count)
+            Assert.Equal(150, f1.lvCustomer.Items.Count)
         End Using
     End Sub
 
