@@ -476,11 +476,11 @@ Partial Public Class Customer
         _FieldNativeDbTypes = New Dictionary(Of String, Integer)(5)
         ' Fields that share a DbType above share a value here, so the two dictionaries change
         ' together.
-        _FieldNativeDbTypes.Add("cu_pk", 8)
-        _FieldNativeDbTypes.Add("cu_Name", 22)
-        _FieldNativeDbTypes.Add("cu_Address1", 22)
-        _FieldNativeDbTypes.Add("cu_Address2", 22)
-        _FieldNativeDbTypes.Add("cu_State", 3)
+        _FieldNativeDbTypes.Add("cu_pk", SqlDbType.Int)
+        _FieldNativeDbTypes.Add("cu_Name", SqlDbType.VarChar)
+        _FieldNativeDbTypes.Add("cu_Address1", SqlDbType.VarChar)
+        _FieldNativeDbTypes.Add("cu_Address2", SqlDbType.VarChar)
+        _FieldNativeDbTypes.Add("cu_State", SqlDbType.Char)
 
         ' This is created empty, so no field carries a permission key.
         _FieldPermissionKeys = New Dictionary(Of String, String)(5)
