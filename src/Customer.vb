@@ -91,11 +91,8 @@ Partial Public Class Customer
 #End Region
 
 #Region "Broken Rules Wrappers"
-    ''' <summary>
-    ''' DirectCast to System.Enum makes MyBase pick its overload that takes an Enum.
-    ''' </summary>
     Protected Sub AddBrokenRule(ByVal Field As CustomerFieldNames, ByVal ErrorMessage As String)
-        MyBase.AddBrokenRule(DirectCast(Field, System.Enum), ErrorMessage)
+        MyBase.AddBrokenRule(Field, ErrorMessage)
     End Sub
 
     Protected Sub AddBrokenRule(ByVal FieldName As String, ByVal ErrorMessage As String)
@@ -103,7 +100,7 @@ Partial Public Class Customer
     End Sub
 
     Protected Sub AddBrokenRuleByKey(ByVal Field As CustomerFieldNames, ByVal ErrorMessageKey As String)
-        MyBase.AddBrokenRuleByKey(DirectCast(Field, System.Enum), ErrorMessageKey)
+        MyBase.AddBrokenRuleByKey(Field, ErrorMessageKey)
     End Sub
 
     Protected Sub AddBrokenRuleByKey(ByVal FieldName As String, ByVal ErrorMessageKey As String)
